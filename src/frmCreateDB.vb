@@ -1,0 +1,50 @@
+Public Class frmCreateDB
+    Private Sub btnAdd_Click(sender As Object, e As EventArgs) Handles btnAdd.Click
+        Dim db As New CDB(g_strPath)
+
+        Dim sql As String = "select noteTipName from tblTipName"
+        Dim sdr As SqlClient.SqlDataReader = db.ExecuteReader(sql)
+
+        Dim exists As Boolean = False
+        While sdr.Read
+            Dim tiptip As String = Trim(sdr("noteTipName"))
+            If tiptip = txtDBName.Text Then
+                exists = True
+                Exit While
+            End If
+        End While
+
+        If exists Then
+            MsgBox("이미 존재하는 데이터베이스 입니다. 다른 이름을 사용해주세요.")
+        Else
+            Dim sql2 As String = "Insert into tblTipName(noteTipName, noteUser) values " &
+                                "(@noteTipName, @noteUser)"
+
+            Dim cmd As New SqlClient.SqlCommand(sql2)
+            cmd.Parameters.Add("@noteTipName", SqlDbType.NChar).Value = txtDBName.Text
+            cmd.Parameters.Add("@noteUser", SqlDbType.NChar).Value = g_userName
+
+            InsertUpdateData(cmd)
+
+            MsgBox("등록 되었습니다.")
+            Me.Dispose()
+        End If
+    End Sub
+
+    Function InsertUpdateData(ByVal cmd As SqlClient.SqlCommand) As Boolean
+        Dim connection As New SqlClient.SqlConnection(g_strPath)
+        cmd.CommandType = CommandType.Text
+        cmd.Connection = connection
+
+        Try
+            connection.Open()
+            cmd.ExecuteNonQuery()
+            Return True
+        Catch
+            Return False
+        Finally
+            connection.Close()
+            connection.Dispose()
+        End Try
+    End Function
+End Class
