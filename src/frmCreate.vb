@@ -82,7 +82,7 @@ Public Class frmCreate
                 InsertUpdateData(cmd2)
 
                 MsgBox("등록 되었습니다.")
-                Me.Dispose()
+                Me.Close()
             End If
         Else
             MsgBox("비밀번호와 비밀번호확인이 일치하지 않습니다.")

@@ -27,7 +27,7 @@ Public Class frmCreateDB
             InsertUpdateData(cmd)
 
             MsgBox("등록 되었습니다.")
-            Me.Dispose()
+            Me.Close()
         End If
     End Sub
 

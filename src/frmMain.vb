@@ -167,7 +167,7 @@ Public Class frmMain
     ''' <summary>
     ''' m_bResultShow starts False to match ShowResultList(False) at load.
     ''' </summary>
-    Private Sub 결과창ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 결과창ToolStripMenuItem.Click
+    Private Sub 결과창ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 결과창ToolStripMenuItem.Click, 검색결과ToolStripMenuItem.Click, ToolStripButton5.Click, picResultClose.Click
         If m_bResultShow = True Then
             ShowResultList(False)
             m_bResultShow = False
@@ -258,6 +258,7 @@ Public Class frmMain
             sdrNote = cmdNote.ExecuteReader()
             SetTreeNode(sdrNote)
             sdrNote.Close()
+            Call tvContextMenuStrip()
         Catch ex As SqlClient.SqlException
             MsgBox(ex.Message, MsgBoxStyle.Critical, "오류")
             Return False
@@ -453,7 +454,7 @@ Public Class frmMain
 
     End Sub
 
-    Private Sub 팁추가ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 팁추가ToolStripMenuItem.Click
+    Private Sub 팁추가ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 팁추가ToolStripMenuItem.Click, ToolStripMenuItem4.Click
         Dim frmadd As New frmAdd
         frmadd.SetParent(Me)
         frmadd.SetMode(FORM_MODE.FM_INSERT)
@@ -516,16 +517,16 @@ Public Class frmMain
                 sqlTran.Rollback()
                 MsgBox(ex.Message, MsgBoxStyle.Critical, "오류")
             End Try
+
+            ' Reloading from the database shows what was stored, not what is still in the editor.
+            Call SelectedContents()
         Else
             MsgBox("트리 아이템에서 팁 제목을 선택하신 후, 변경된 팁 내용을 저장하셔야 합니다.", MsgBoxStyle.Information, "알림")
         End If
 
-        ' Reloading from the database shows what was stored, not what is still in the editor.
-        Call SelectedContents()
-
     End Sub
 
-    Private Sub 팁삭제ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 팁삭제ToolStripMenuItem.Click
+    Private Sub 팁삭제ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 팁삭제ToolStripMenuItem.Click, ToolStripMenuItem3.Click
         Dim tnItem As TreeNode = treeContents.SelectedNode
 
         If tnItem.ImageIndex = TREE_IMAGE.TI_ITEM Then
@@ -535,9 +536,9 @@ Public Class frmMain
                 DeleteItem(tnItem.Tag)
                 ' Parent is read into tnGItem first because Remove detaches the node, and a
                 ' detached node's Parent is Nothing.
-                treeContents.Nodes.Remove(tnItem)
+                tnItem.Remove()
                 If tnGItem.LastNode Is Nothing Then
-                    treeContents.Nodes.Remove(tnGItem)
+                    tnGItem.Remove()
                 Else
                     Dim tnNextItem As TreeNode
                     tnNextItem = tnGItem.FirstNode
@@ -618,11 +619,11 @@ Public Class frmMain
             If nReturn = vbYes Then
                 Dim tnGItem As TreeNode = tnItem.Parent
                 DeleteItem(tnItem.Tag)
-                ' Parent was taken before Remove, since a detached node no longer has one. Remove
-                ' takes the node out of whichever collection holds it.
-                treeContents.Nodes.Remove(tnItem)
+                ' Parent was taken before Remove, since a detached node no longer has one. The
+                ' node's own Remove takes it out of its parent's collection.
+                tnItem.Remove()
                 If tnGItem.LastNode Is Nothing Then
-                    treeContents.Nodes.Remove(tnGItem)
+                    tnGItem.Remove()
                 Else
                     Dim tnNextItem As TreeNode
                     tnNextItem = tnGItem.FirstNode
@@ -653,7 +654,7 @@ Public Class frmMain
 
         temp = db.ExecuteReader("select noteUser from tblTipName where noteTipName = '" & Replace(strNoteTipName, "'", "''") & "'")
 
-        If temp.Item("noteUser") = g_userName Then
+        If temp.Read() AndAlso temp.Item("noteUser") = g_userName Then
             ' Only the collection's owner reaches this prompt. Tips are deleted first, then the
             ' tblTipName row, each in its own transaction, so the second delete runs even when the
             ' first fails.
@@ -694,5 +695,64 @@ Public Class frmMain
 
             End If
         End If
+    End Sub
+
+    Private Sub 팁명변경ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 팁명변경ToolStripMenuItem.Click, ToolStripButton2.Click, 팁수정ToolStripMenuItem.Click
+        ' UpdateTreeItem renames the selected node and its parent, so a tip must be selected.
+        If treeContents.SelectedNode.ImageIndex = TREE_IMAGE.TI_ITEM Then
+            Dim frmadd As New frmAdd
+            frmadd.SetParent(Me)
+            frmadd.SetMode(FORM_MODE.FM_UPDATE)
+            frmadd.ShowDialog(Me)
+        Else
+            MsgBox("변경할 아이템(팁 제목)을 선택해주세요.", MsgBoxStyle.Information, "알림")
+        End If
+    End Sub
+
+    Private Sub 종료ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 종료ToolStripMenuItem.Click
+        Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Lists the collection's tips whose title holds the word, with noteSeq in each item's Tag.
+    ''' </summary>
+    Private Sub 검색ToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles 검색ToolStripMenuItem1.Click, 검색ToolStripMenuItem.Click, ToolStripButton4.Click
+        Dim strWord As String = Trim(InputBox("검색할 팁 제목을 입력해주세요.", "검색"))
+        If strWord = "" Then
+            MsgBox("검색어를 입력해주세요.", MsgBoxStyle.Information, "알림")
+            Exit Sub
+        End If
+
+        lstResult.Items.Clear()
+        Try
+            Dim cmdNote As New SqlClient.SqlCommand("SELECT noteSeq, noteGroup, noteTitle FROM tblNote WHERE noteTipName = @noteTipName AND noteTitle LIKE @noteTitle", g_strCon)
+            cmdNote.Parameters.AddWithValue("@noteTipName", If(strNoteTipName, ""))
+            cmdNote.Parameters.AddWithValue("@noteTitle", "%" & strWord & "%")
+            Dim sdrNote As SqlClient.SqlDataReader = cmdNote.ExecuteReader()
+            Do While sdrNote.Read()
+                Dim lvItem As ListViewItem = lstResult.Items.Add(Trim(sdrNote.Item("noteGroup")))
+                lvItem.SubItems.Add(Trim(sdrNote.Item("noteTitle")))
+                lvItem.Tag = CStr(sdrNote.Item("noteSeq"))
+            Loop
+            sdrNote.Close()
+        Catch ex As SqlClient.SqlException
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "오류")
+        End Try
+
+        ShowResultList(True)
+        m_bResultShow = True
+    End Sub
+
+    ''' <summary>
+    ''' Selects the result's tip in the tree, and AfterSelect opens it.
+    ''' </summary>
+    Private Sub lstResult_ItemActivate(sender As Object, e As EventArgs) Handles lstResult.ItemActivate
+        For Each tnGroup As TreeNode In treeContents.Nodes(0).Nodes
+            For Each tnItem As TreeNode In tnGroup.Nodes
+                If tnItem.Tag = lstResult.SelectedItems(0).Tag Then
+                    treeContents.SelectedNode = tnItem
+                End If
+            Next
+        Next
     End Sub
 End Class
