@@ -273,11 +273,18 @@ Public Class JobTests
         main.lstResult.GetType().GetMethod("OnItemActivate", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(main.lstResult, {EventArgs.Empty})
         Assert.Equal("사과 파이", main.treeContents.SelectedNode.Text)
         Assert.Equal("파이 만드는 법", main.hwpContents.Text)
-        Type("")
+        Assert.Empty(Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Job13_SearchWithEmptyWordIsTold()
+        CreateUser("job13b", "pw", "tips13b")
+        Dim main As frmMain = StartMain("job13b", "pw")
+        Type(" ")
         Reply(DialogResult.OK)
         main.ToolStripButton4.PerformClick()
         Assert.Equal({"검색어를 입력해주세요."}, Messages)
-        Assert.Equal(2, main.lstResult.Items.Count)
+        Assert.False(main.panBottom.Visible)
     End Sub
 
     <Fact>

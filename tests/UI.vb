@@ -42,7 +42,6 @@ Module UI
 
     Private Sub s_timer_Tick(sender As Object, e As EventArgs) Handles s_timer.Tick
         Dim top As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible)
-        If Environment.GetEnvironmentVariable("UI_TRACE") <> "" Then Console.Error.WriteLine("tick " & String.Join(",", Application.OpenForms.Cast(Of Form)().Select(Function(f) f.GetType().Name & ":" & f.Visible & ":" & f.Modal)) & " answers=" & s_answers.Count & " " & String.Join("|", Messages))
         If top Is Nothing OrElse Not top.Modal Then
             s_waitingSince = Now
         ElseIf top IsNot s_seen Then
