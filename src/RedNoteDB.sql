@@ -1,6 +1,6 @@
 CREATE TABLE tblUser (
     noteUser nvarchar(50) NOT NULL PRIMARY KEY,
-    notePwd nvarchar(50) NOT NULL,
+    notePwd nvarchar(100) NOT NULL,
     lastDB nchar(50) NULL
 );
 

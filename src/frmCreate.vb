@@ -54,6 +54,13 @@ Public Class frmCreate
             Exit Sub
         End If
 
+        txtDbName.Text = Trim(txtDbName.Text)
+        If txtDbName.Text = "" Then
+            MsgBox("사용할 데이터베이스명을 입력해주세요.")
+            txtDbName.Focus()
+            Exit Sub
+        End If
+
         If txtPwd.Text = txtRepeat.Text Then
             Dim dt As DataTable = db.GetDataTable("select noteUser from tblUser where noteUser = '" & txtAcount.Text.Replace("'", "''") & "'")
             If dt.Rows.Count <> 0 Then
@@ -66,11 +73,14 @@ Public Class frmCreate
 
                 Dim cmd As New SqlClient.SqlCommand(sql)
                 cmd.Parameters.Add("@noteUser", SqlDbType.NChar).Value = txtAcount.Text
-                cmd.Parameters.Add("@notePwd", SqlDbType.NChar).Value = txtPwd.Text
+                cmd.Parameters.Add("@notePwd", SqlDbType.NChar).Value = HashPassword(txtPwd.Text)
                 cmd.Parameters.Add("@lastDB", SqlDbType.NChar).Value = txtDbName.Text
                 cmd.Parameters.Add("@noteTipName", SqlDbType.NChar).Value = txtDbName.Text
 
-                InsertUpdateData(cmd)
+                If InsertUpdateData(cmd) = False Then
+                    MsgBox("등록에 실패했습니다.")
+                    Exit Sub
+                End If
 
                 Dim sql2 As String = "Insert into tblTipName(noteTipName, noteUser) values" &
                                     " (@noteTipName, @noteUser)"
@@ -79,7 +89,15 @@ Public Class frmCreate
                 cmd2.Parameters.Add("@noteTipName", SqlDbType.NChar).Value = txtDbName.Text
                 cmd2.Parameters.Add("@noteUser", SqlDbType.NChar).Value = txtAcount.Text
 
-                InsertUpdateData(cmd2)
+                ' When the collection can't be added (its name may be another user's), the user
+                ' added above is taken out again, so no account is left half made.
+                If InsertUpdateData(cmd2) = False Then
+                    Dim cmd3 As New SqlClient.SqlCommand("Delete from tblUser where noteUser = @noteUser")
+                    cmd3.Parameters.Add("@noteUser", SqlDbType.NChar).Value = txtAcount.Text
+                    InsertUpdateData(cmd3)
+                    MsgBox("등록에 실패했습니다.")
+                    Exit Sub
+                End If
 
                 MsgBox("등록 되었습니다.")
                 Me.Close()

@@ -1,5 +1,12 @@
 Public Class frmCreateDB
     Private Sub btnAdd_Click(sender As Object, e As EventArgs) Handles btnAdd.Click
+        txtDBName.Text = Trim(txtDBName.Text)
+        If txtDBName.Text = "" Then
+            MsgBox("사용할 데이터베이스명을 입력해주세요.")
+            txtDBName.Focus()
+            Exit Sub
+        End If
+
         Dim db As New CDB(g_strPath)
 
         Dim sql As String = "select noteTipName from tblTipName"
@@ -13,6 +20,7 @@ Public Class frmCreateDB
                 Exit While
             End If
         End While
+        sdr.Close()
 
         If exists Then
             MsgBox("이미 존재하는 데이터베이스 입니다. 다른 이름을 사용해주세요.")
@@ -24,7 +32,10 @@ Public Class frmCreateDB
             cmd.Parameters.Add("@noteTipName", SqlDbType.NChar).Value = txtDBName.Text
             cmd.Parameters.Add("@noteUser", SqlDbType.NChar).Value = g_userName
 
-            InsertUpdateData(cmd)
+            If InsertUpdateData(cmd) = False Then
+                MsgBox("등록에 실패했습니다.")
+                Exit Sub
+            End If
 
             MsgBox("등록 되었습니다.")
             Me.Close()

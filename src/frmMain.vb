@@ -51,6 +51,7 @@ Public Class frmMain
         ' InitTree, because SetTreeNode adds groups under Nodes(0).
         If InitDatabase() = False Then
             MsgBox("데이터베이스에 연결 실패하여 프로그램을 종료합니다.", MsgBoxStyle.Information, "알림")
+            End
         End If
     End Sub
 
@@ -248,7 +249,8 @@ Public Class frmMain
     Private Function InitDatabase() As Boolean
         Try
             ' This connection stays open and every later command shares it. Any reader on it must
-            ' be closed before another command runs.
+            ' be closed before another command runs. The one it replaces is closed first.
+            If TypeOf g_strCon Is SqlClient.SqlConnection Then g_strCon.Close()
             g_strCon = New SqlClient.SqlConnection(GetConnectionStr())
             Dim sdrNote As SqlClient.SqlDataReader
             Dim cmdNote As New SqlClient.SqlCommand("SELECT * FROM tblNote where noteTipName = @noteTipName", g_strCon)
@@ -428,6 +430,10 @@ Public Class frmMain
         Dim cmdBook As SqlClient.SqlCommand
         Dim sqlTran As SqlClient.SqlTransaction
 
+        ' At load, iniCombobox can select the collection before InitDatabase has opened the shared
+        ' connection; g_strCon is then still a string, and that collection is the one loading.
+        If Not TypeOf g_strCon Is SqlClient.SqlConnection Then Exit Sub
+
         Try
             ' A command on a connection with an open local transaction must have that transaction
             ' set, so every command here is enlisted before it executes.
@@ -488,10 +494,10 @@ Public Class frmMain
         Dim binaryRtf As Byte()
         ' The editor content goes through temp.hwp because noteFile stores the bytes of that file.
         hwpContents.SaveAs(tmpFileName)
-        hwpContents.Clear()
         Dim tnItem As TreeNode = treeContents.SelectedNode
 
         If tnItem.SelectedImageIndex = TREE_IMAGE.TI_ITEM Then
+            hwpContents.Clear()
             Dim reader As New IO.FileStream(tmpFileName, IO.FileMode.Open, IO.FileAccess.Read)
             Dim buffReader As New IO.BinaryReader(reader)
             binaryRtf = buffReader.ReadBytes(Convert.ToInt32(reader.Length))
@@ -533,7 +539,7 @@ Public Class frmMain
             Dim nReturn As Integer = MsgBox("선택한 아이템을 삭제하시겠습니까?", MsgBoxStyle.YesNo, "알림")
             If nReturn = vbYes Then
                 Dim tnGItem As TreeNode = tnItem.Parent
-                DeleteItem(tnItem.Tag)
+                If DeleteItem(tnItem.Tag) = False Then Exit Sub
                 ' Parent is read into tnGItem first because Remove detaches the node, and a
                 ' detached node's Parent is Nothing.
                 tnItem.Remove()
@@ -565,8 +571,8 @@ Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Deletes one tblNote row by noteSeq in its own transaction. On an SqlException it rolls back
-    ''' and shows the message.
+    ''' Deletes one tblNote row by noteSeq in its own transaction and returns True. On an
+    ''' SqlException it rolls back, shows the message and returns False.
     ''' </summary>
     Private Function DeleteItem(ByVal strSeq As String) As Boolean
         Dim cmdString As String = "DELETE FROM tblNote WHERE noteSeq = @noteSeq"
@@ -585,7 +591,7 @@ Public Class frmMain
             '' Execute the command.
             cmdNote.ExecuteNonQuery()
             sqlTran.Commit()
-
+            Return True
         Catch ex As SqlClient.SqlException
             sqlTran.Rollback()
             MsgBox(ex.Message, MsgBoxStyle.Critical, "오류")
@@ -618,7 +624,7 @@ Public Class frmMain
             Dim nReturn As Integer = MsgBox("선택한 아이템을 삭제하시겠습니까?", MsgBoxStyle.YesNo, "알림")
             If nReturn = vbYes Then
                 Dim tnGItem As TreeNode = tnItem.Parent
-                DeleteItem(tnItem.Tag)
+                If DeleteItem(tnItem.Tag) = False Then Exit Sub
                 ' Parent was taken before Remove, since a detached node no longer has one. The
                 ' node's own Remove takes it out of its parent's collection.
                 tnItem.Remove()

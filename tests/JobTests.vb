@@ -75,15 +75,24 @@ Public Class JobTests
                                  f.txtAcount.Text = "job3"
                                  f.txtPwd.Text = "c"
                                  f.txtRepeat.Text = "c"
+                                 f.txtDbName.Text = "tips3b"
+                                 f.btnCreate.PerformClick()
+                             End Sub)
+        Reply(DialogResult.OK)
+        Expect(Of frmCreate)(Sub(f)
+                                 f.txtAcount.Text = "job3b"
+                                 f.txtDbName.Text = "tips3"
                                  f.btnCreate.PerformClick()
                              End Sub)
         Reply(DialogResult.OK)
         Expect(Of frmCreate)(Sub(f) f.Close())
         Dim main As frmMain = StartMain("job3", "a")
         Assert.Equal({"사용할 사용자명을 입력해주세요.", "사용할 비밀번호를 입력해주세요.", "비밀번호와 비밀번호확인이 일치하지 않습니다.",
-                      "등록 되었습니다.", "이미 존재하는 사용자명입니다."}, Messages)
+                      "등록 되었습니다.", "이미 존재하는 사용자명입니다.", "등록에 실패했습니다."}, Messages)
         Assert.Equal("tips3", main.treeContents.Nodes(0).Text)
         Assert.Equal("job3", Query("select noteUser from tblTipName where noteTipName = 'tips3'").Rows(0)(0))
+        Assert.Equal(0, Query("select * from tblUser where noteUser = 'job3b'").Rows.Count)
+        Assert.NotEqual("a", Query("select notePwd from tblUser where noteUser = 'job3'").Rows(0)(0))
     End Sub
 
     <Fact>
@@ -98,6 +107,10 @@ Public Class JobTests
         Assert.Equal("tips4", main.wndStatusBar.Text)
         Assert.Same(main.cmsGroup, main.treeContents.Nodes(0).Nodes(0).ContextMenuStrip)
         Assert.Same(main.cmsItem, Tip(main, 0, 0).ContextMenuStrip)
+        Finish()
+        CreateUser("job4b", "pw", New String("팁"c, 50))
+        Assert.Equal(New String("팁"c, 50), StartMain("job4b", "pw").treeContents.Nodes(0).Text)
+        Assert.Empty(Messages)
     End Sub
 
     <Fact>
@@ -231,8 +244,13 @@ Public Class JobTests
         Assert.Equal("저장할 내용", main.hwpContents.Text)
         Reply(DialogResult.OK)
         main.treeContents.SelectedNode = main.treeContents.Nodes(0).Nodes(0)
+        main.hwpContents.Text = "저장 안 된 내용"
         main.ToolStripButton6.PerformClick()
-        Assert.Equal({"트리 아이템에서 팁 제목을 선택하신 후, 변경된 팁 내용을 저장하셔야 합니다."}, Messages)
+        Assert.Equal("저장 안 된 내용", main.hwpContents.Text)
+        Reply(DialogResult.OK)
+        main.treeContents.SelectedNode = main.treeContents.Nodes(0)
+        main.ToolStripButton6.PerformClick()
+        Assert.Equal(Enumerable.Repeat("트리 아이템에서 팁 제목을 선택하신 후, 변경된 팁 내용을 저장하셔야 합니다.", 2), Messages)
     End Sub
 
     <Fact>
