@@ -30,7 +30,7 @@ Public Class frmLogin
         If dt.Rows.Count = 0 Then
             MsgBox("존재하지 않는 사용자명입니다.")
             txtAcount.Focus()
-        ElseIf HashPassword(txtPwd.Text, Convert.FromBase64String(dt.Rows(0)("notePwd")).Take(16).ToArray()) <> dt.Rows(0)("notePwd") Then
+        ElseIf HashPassword(txtPwd.Text, dt.Rows(0)("notePwd")) <> dt.Rows(0)("notePwd") Then
             MsgBox("비밀번호가 일치하지 않습니다.")
             txtPwd.Clear()
             txtPwd.Focus()
