@@ -14,8 +14,8 @@ Public Class frmCreateDB
 
         Dim exists As Boolean = False
         While sdr.Read
-            Dim tiptip As String = Trim(sdr("noteTipName"))
-            If tiptip = txtDBName.Text Then
+            Dim strTipName As String = Trim(sdr("noteTipName"))
+            If strTipName = txtDBName.Text Then
                 exists = True
                 Exit While
             End If

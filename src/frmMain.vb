@@ -33,7 +33,7 @@ Public Class frmMain
         Me.Location = Screen.AllScreens(lastMonitor).Bounds.Location
         Dim temp As Size = SystemInformation.PrimaryMonitorSize
         Me.Width = temp.Width / 1.5
-        Me.Height = temp.Height - (35)
+        Me.Height = temp.Height - 35
 
         hwpContents.RegisterModule("FilePathCheckDLL", "FilePathCheckerModuleExample")
 
@@ -270,8 +270,7 @@ Public Class frmMain
     End Function
 
     Public Function GetConnectionStr() As String
-        Dim strCon As String = g_strPath
-        Return strCon
+        Return g_strPath
     End Function
 
     ''' <summary>
@@ -347,7 +346,7 @@ Public Class frmMain
         ' The root has no parent, so it is kept away from GetStatusText. Group nodes fall through
         ' the Select Case and load nothing.
         If e.Node IsNot treeContents.Nodes(0) Then
-            Dim nIndex As Integer = CType(e.Node.ImageIndex, Integer)
+            Dim nIndex As Integer = e.Node.ImageIndex
 
             Select Case nIndex
                 Case TREE_IMAGE.TI_ITEM
@@ -424,7 +423,7 @@ Public Class frmMain
         Return binaryRtf
     End Function
 
-    Private Sub ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbLastDB.SelectedIndexChanged
+    Private Sub cmbLastDB_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbLastDB.SelectedIndexChanged
 
         Dim cmdString As String = "UPDATE tblUser SET lastDB = @lastDB WHERE noteUser = @noteUser"
         Dim cmdBook As SqlClient.SqlCommand
